@@ -54,7 +54,6 @@ Partial Class Form1
         '
         'cboCounters
         '
-        Me.cboCounters.ItemHeight = 13
         Me.cboCounters.Location = New System.Drawing.Point(8, 32)
         Me.cboCounters.Name = "cboCounters"
         Me.cboCounters.Size = New System.Drawing.Size(208, 21)
