@@ -69,17 +69,13 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub VisaVärdeShowsASampleOfTheChosenCounter()
+    Public Sub VisaVärdeShowsASampleOfTheChosenCounterAndInstance()
         Using form = ShownForm()
+            ' No instance chosen: InstanceName stays unset.
             Combo(form, "cboCategories").SelectedItem = "Mono Memory"
             Combo(form, "cboCounters").SelectedItem = "Total Physical Memory"
             Assert.True(Double.Parse(PressButton(form)) > 0)
-        End Using
-    End Sub
 
-    <Fact>
-    Public Sub VisaVärdeReadsTheChosenInstance()
-        Using form = ShownForm()
             Combo(form, "cboCategories").SelectedItem = "Process"
             Combo(form, "cboInstances").SelectedIndex = 0
             Combo(form, "cboCounters").SelectedItem = "Thread Count"
