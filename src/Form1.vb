@@ -35,20 +35,25 @@ Public Class Form1
 
         arrPerformanceCounter = New System.Diagnostics.PerformanceCounter()
 
-        arrPerformanceCounter.CategoryName = strCategory
-        arrPerformanceCounter.CounterName = strCounter
+        Try
+            arrPerformanceCounter.CategoryName = strCategory
+            arrPerformanceCounter.CounterName = strCounter
 
-        ' A combo left unselected leaves its string Nothing, and VB compares Nothing as equal to
-        ' "", so InstanceName is set only for a real choice.
-        If strInstance <> "" Then
-            arrPerformanceCounter.InstanceName = strInstance
-        End If
+            ' A combo left unselected leaves its string Nothing, and VB compares Nothing as equal to
+            ' "", so InstanceName is set only for a real choice.
+            If strInstance <> "" Then
+                arrPerformanceCounter.InstanceName = strInstance
+            End If
 
-        ' Counters that compute a rate need two samples, so on this freshly made counter they read
-        ' 0.
-        MsgBox(arrPerformanceCounter.NextValue().ToString())
-
-        arrPerformanceCounter.Close()
+            ' Counters that compute a rate need two samples, so on this freshly made counter they read
+            ' 0.
+            MsgBox(arrPerformanceCounter.NextValue().ToString())
+        Catch ex As Exception
+            ' No category or counter chosen, or a counter that can't be read.
+            MsgBox(ex.Message)
+        Finally
+            arrPerformanceCounter.Close()
+        End Try
 
     End Sub
 

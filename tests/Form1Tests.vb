@@ -71,6 +71,9 @@ Public Class Form1Tests
     <Fact>
     Public Sub VisaVärdeShowsASampleOfTheChosenCounterAndInstance()
         Using form = ShownForm()
+            ' Nothing chosen: the error is shown, and the program goes on.
+            Assert.Contains("categoryName", PressButton(form))
+
             ' No instance chosen: InstanceName stays unset.
             Combo(form, "cboCategories").SelectedItem = "Mono Memory"
             Combo(form, "cboCounters").SelectedItem = "Total Physical Memory"
