@@ -14,7 +14,7 @@ Public Class Form1
     ''' Reads the three selections and shows one sample of that counter.
     ''' </summary>
     Private Sub btnPerf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPerf.Click
-        Dim arrPerformanceCounter As System.Diagnostics.PerformanceCounter
+        Dim objPerformanceCounter As System.Diagnostics.PerformanceCounter
         Dim strCategory As String
 
         If cboCategories.SelectedIndex >= 0 Then
@@ -33,26 +33,26 @@ Public Class Form1
             strInstance = cboInstances.Items(cboInstances.SelectedIndex)
         End If
 
-        arrPerformanceCounter = New System.Diagnostics.PerformanceCounter()
+        objPerformanceCounter = New System.Diagnostics.PerformanceCounter()
 
         Try
-            arrPerformanceCounter.CategoryName = strCategory
-            arrPerformanceCounter.CounterName = strCounter
+            objPerformanceCounter.CategoryName = strCategory
+            objPerformanceCounter.CounterName = strCounter
 
             ' A combo left unselected leaves its string Nothing, and VB compares Nothing as equal to
             ' "", so InstanceName is set only for a real choice.
             If strInstance <> "" Then
-                arrPerformanceCounter.InstanceName = strInstance
+                objPerformanceCounter.InstanceName = strInstance
             End If
 
             ' Counters that compute a rate need two samples, so on this freshly made counter they read
             ' 0.
-            MsgBox(arrPerformanceCounter.NextValue().ToString())
+            MsgBox(objPerformanceCounter.NextValue().ToString())
         Catch ex As Exception
             ' No category or counter chosen, or a counter that can't be read.
             MsgBox(ex.Message)
         Finally
-            arrPerformanceCounter.Close()
+            objPerformanceCounter.Close()
         End Try
 
     End Sub
