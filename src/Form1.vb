@@ -64,11 +64,11 @@ Public Class Form1
         Dim i As Integer
 
         '' hämtar kategori listan
-        Dim arrCounters As System.Diagnostics.PerformanceCounterCategory() = System.Diagnostics.PerformanceCounterCategory.GetCategories()
+        Dim arrCategories As System.Diagnostics.PerformanceCounterCategory() = System.Diagnostics.PerformanceCounterCategory.GetCategories()
 
         '' lägger till alla kategorier i listan
-        For i = 0 To arrCounters.Length - 1
-            Me.cboCategories.Items.Add(arrCounters(i).CategoryName)
+        For i = 0 To arrCategories.Length - 1
+            Me.cboCategories.Items.Add(arrCategories(i).CategoryName)
         Next
 
     End Sub
